@@ -19,6 +19,9 @@ Public Class AppConfig
     Private Const DEFAULT_InstalledResourceCode As String = "VszE3PyWU0sG/AwIowG+JPE7SRSE1dmElTzA26m7uJo="
     Private Const DEFAULT_VerboseLogging As Boolean = False
     Private Const DEFAULT_WindowState As FormWindowState = FormWindowState.Normal
+    Private Const DEFAULT_RFID_COMPort As String = "COM1"
+    Private Const DEFAULT_RFID_OperatingMode As ReadWriteMode = ReadWriteMode.ReadOnly
+    Private Const DEFAULT_RFID_OptionsPassword As String = ""
 #End Region
 
 #Region " Property Backers "
@@ -31,6 +34,9 @@ Public Class AppConfig
     Private _VerboseLogging As Boolean
     Private _Location As Point
     Private _WindowState As FormWindowState
+    Private _RFID_COMPort As String
+    Private _RFID_OperatingMode As ReadWriteMode
+    Private _RFID_OptionsPassword As String
 #End Region
 
     ''' <summary>
@@ -40,6 +46,10 @@ Public Class AppConfig
     Public Sub New()
         Me.SetDefaults()
     End Sub
+
+    Public Shared Function GetInstance() As AppConfig
+        Return New AppConfig()
+    End Function
 
 #Region " Properties "
     Public Property SettingsUpgraded() As Boolean
@@ -123,6 +133,33 @@ Public Class AppConfig
         End Set
     End Property
 
+    Public Property RFID_COMPort() As String
+        Get
+            Return Me._RFID_COMPort
+        End Get
+        Set(ByVal value As String)
+            Me._RFID_COMPort = value
+        End Set
+    End Property
+
+    Public Property RFID_OperatingMode() As ReadWriteMode
+        Get
+            Return Me._RFID_OperatingMode
+        End Get
+        Set(ByVal value As ReadWriteMode)
+            Me._RFID_OperatingMode = value
+        End Set
+    End Property
+
+    Public Property RFID_OptionsPassword() As String
+        Get
+            Return Me._RFID_OptionsPassword
+        End Get
+        Set(ByVal value As String)
+            Me._RFID_OptionsPassword = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' A Point cannot be a Const, so this default is a Shared ReadOnly field.
     ''' </summary>
@@ -143,6 +180,9 @@ Public Class AppConfig
         Me.VerboseLogging = DEFAULT_VerboseLogging
         Me.Location = DEFAULT_Location
         Me.WindowState = DEFAULT_WindowState
+        Me.RFID_COMPort = DEFAULT_RFID_COMPort
+        Me.RFID_OperatingMode = DEFAULT_RFID_OperatingMode
+        Me.RFID_OptionsPassword = DEFAULT_RFID_OptionsPassword
     End Sub
 
     ''' <summary>
@@ -152,14 +192,14 @@ Public Class AppConfig
     Protected Overrides Function OnCreateDefaultProvider(ByVal sectionName As String,
                                                          ByVal configData As Object) As Westwind.Utilities.Configuration.IConfigurationProvider
         ' The provider keeps its file in this folder, so the folder has to exist first.
-        If Not IO.Directory.Exists(ProgramData) Then
-            IO.Directory.CreateDirectory(ProgramData)
+        If Not IO.Directory.Exists(GetCommonAppDataPath()) Then
+            IO.Directory.CreateDirectory(GetCommonAppDataPath())
         End If
         Dim provider As New ConfigurationFileConfigurationProvider(Of AppConfig)()
         provider.SectionName = sectionName
 
         'Update this file location if using SQLconfig
-        provider.ConfigurationFile = IO.Path.Combine(ProgramData, "DoorQualityAuditStation.config")
+        provider.ConfigurationFile = IO.Path.Combine(GetCommonAppDataPath(), "DoorQualityAuditStation.config")
 
         'Update this encrypt key if using SQLconfig
         provider.EncryptionKey = "<encryption-key>"
@@ -217,6 +257,31 @@ Public Class App
 
             CBErrorLogger.ShowLogViewer()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Entries go to DoorQualityAuditStation.log in the common application-data folder while
+    ''' VerboseLogging is on, and to no file while it is off.
+    ''' </summary>
+    Public Shared Sub InitLogger()
+        SetLogFile(If(Configuration.VerboseLogging, IO.Path.Combine(GetCommonAppDataPath(), "DoorQualityAuditStation.log"), Nothing))
+    End Sub
+
+    ''' <summary>
+    ''' The type, message and stack trace of ex and of each inner exception.
+    ''' </summary>
+    Public Shared Function BuildExceptionText(ByVal ex As Exception) As String
+        Dim text As New System.Text.StringBuilder()
+        Do While (ex IsNot Nothing)
+            text.AppendLine(String.Format("{0}: {1}", ex.GetType().FullName, ex.Message))
+            text.AppendLine(ex.StackTrace)
+            ex = ex.InnerException
+        Loop
+        Return text.ToString()
+    End Function
+
+    Public Shared Sub SignalFailure()
+        MessageBox.Show("An error occurred and has been logged.", "Door Quality Audit Station", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Sub
 
 End Class
