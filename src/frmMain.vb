@@ -131,7 +131,7 @@ Public Class frmMain
         App.InitLogger()
 
         ' Set the log level.
-        If (App.Configuration.LogToFile) Then
+        If (App.Configuration.VerboseLogging) Then
 
             ' Logging to file selects Debug level and otherwise Info. mnuOptions_Click repeats
             ' this mapping, so keep the two in step.
@@ -144,7 +144,7 @@ Public Class frmMain
         End If
 
         ' Log application startup.
-        Logger.Log(Logger.LogLevel.Info, "Door Quality Audit Station has started.", If(App.Configuration.LogToFile, "Debug", "Info"))
+        Logger.Log(Logger.LogLevel.Info, "Door Quality Audit Station has started.", If(App.Configuration.VerboseLogging, "Debug", "Info"))
 
         ' Clear the tag data.
         lblTagData.Text = Nothing
@@ -159,7 +159,7 @@ Public Class frmMain
         _Mode = RunModes.Idle
 
         ' Set the inactivity timeout.
-        tmrInactive.Interval = App.Configuration.InactiveTimeout * 60 * 1000
+        tmrInactive.Interval = App.Configuration.InactiveTimer_Minutes * 60 * 1000
 
         ' Instantiate the M5e module.
         _Module = New M5eControl()
@@ -183,7 +183,7 @@ Public Class frmMain
         _Module.Init(App.Configuration.RFID_COMPort)
 
         ' Set antenna set.
-        _Module.Antennas = CType(App.Configuration.RFID_Antennas, Antennas)
+        _Module.Antennas = CType(App.Configuration.RG900_Antenna, Antennas)
 
         ' Set operating mode.
         _Module.SetReadWriteMode(App.Configuration.RFID_OperatingMode)
@@ -309,25 +309,25 @@ Public Class frmMain
         ' The options form opens only after the entered password matches the configured one.
         If (Me.CheckPassword(App.Configuration.RFID_OptionsPassword)) Then
 
-            ' The second argument tells the options form whether a scan is running. LogToFile is
+            ' The second argument tells the options form whether a scan is running. VerboseLogging is
             ' captured before ShowDialog so that a change made in the form can be detected
             ' afterwards. The operating mode is reapplied after the dialog whether or not the port
             ' was reopened.
             Using optsForm = New frmOptions(_Module, _Mode <> RunModes.Idle)
 
                 ' Save the log setting.
-                Dim previousLogToFile = App.Configuration.LogToFile
+                Dim previousLogToFile = App.Configuration.VerboseLogging
 
                 ' Launch options form.
                 Dim dr As DialogResult = optsForm.ShowDialog()
 
                 ' Did the log to file setting change?
-                If (previousLogToFile <> App.Configuration.LogToFile) Then
+                If (previousLogToFile <> App.Configuration.VerboseLogging) Then
 
                     ' Set the log level.
                     App.InitLogger()
-                    ' This is the same LogToFile-to-level mapping as OnLoad.
-                    If (App.Configuration.LogToFile) Then
+                    ' This is the same VerboseLogging-to-level mapping as OnLoad.
+                    If (App.Configuration.VerboseLogging) Then
 
                         Logger.SetLogLevel(Logger.LogLevel.Debug)
 
@@ -338,7 +338,7 @@ Public Class frmMain
                     End If
 
                     ' Log this change.
-                    Logger.Log(Logger.LogLevel.Info, "Door Quality Audit Station has started.", If(App.Configuration.LogToFile, "Debug", "Info"))
+                    Logger.Log(Logger.LogLevel.Info, "Door Quality Audit Station has started.", If(App.Configuration.VerboseLogging, "Debug", "Info"))
 
                 End If
 
@@ -411,7 +411,7 @@ Public Class frmMain
     ''' <summary>
     ''' Only starts from Idle. The mode is set before the asynchronous read begins, because
     ''' _Module_TagsRead drops tag batches unless the mode is ReadTags. The inactivity interval is
-    ''' set in OnLoad as InactiveTimeout minutes * 60 * 1000; for example, 5 gives 300000 ms.
+    ''' set in OnLoad as InactiveTimer_Minutes minutes * 60 * 1000; for example, 5 gives 300000 ms.
     ''' </summary>
     Private Sub DoReadTagsStart()
         If (_Mode = RunModes.Idle) Then
@@ -454,6 +454,16 @@ Public Class frmMain
         _Mode = cMode
         Me.DoInitControls()
 
+    End Sub
+
+    ''' <summary>
+    ''' Sets the controls for the current mode and reader state: the scan button works only while
+    ''' the reader is connected, and the "Reading..." label shows only while reading.
+    ''' </summary>
+    Private Sub DoInitControls()
+        btnReadTagsStartStop.Enabled = HardwareConnectionOK
+        btnReadTagsStartStop.Text = If(_Mode = RunModes.ReadTags, "Stop" & vbCrLf & "Scanning", "Scan RFID" & vbCrLf & "Tags")
+        lblScanning.Visible = (_Mode = RunModes.ReadTags)
     End Sub
 
 #End Region
@@ -741,7 +751,7 @@ Public Class frmMain
 
     ''' <summary>
     ''' My.Settings.Upgrade carries forward user settings from a previous version, once. The values
-    ''' are then copied into App.Configuration once, guarded by SettingsMigrated. After that,
+    ''' are then copied into App.Configuration once, guarded by App.Configuration.SettingsUpgraded. After that,
     ''' App.Configuration is the only source these settings are read from.
     ''' </summary>
     Protected Sub UpgradeMySettings()
@@ -750,15 +760,15 @@ Public Class frmMain
             My.Settings.SettingsUpgraded = True
             My.Settings.Save()
         End If
-        If (Not App.Configuration.SettingsMigrated) Then
-            App.Configuration.SettingsMigrated = True
+        If (Not App.Configuration.SettingsUpgraded) Then
+            App.Configuration.SettingsUpgraded = True
             App.Configuration.RFID_COMPort = My.Settings.RFID_COMPort
-            App.Configuration.RFID_Antennas = My.Settings.RFID_Antennas
+            App.Configuration.RG900_Antenna = My.Settings.RFID_Antennas
             App.Configuration.RFID_OperatingMode = My.Settings.RFID_OperatingMode
             App.Configuration.RFID_OptionsPassword = My.Settings.RFID_OptionsPassword
-            App.Configuration.LogToFile = My.Settings.LogToFile
-            App.Configuration.InactiveTimeout = My.Settings.InactiveTimeout
-            App.Configuration.WindowLocation = My.Settings.WindowLocation
+            App.Configuration.VerboseLogging = My.Settings.LogToFile
+            App.Configuration.InactiveTimer_Minutes = My.Settings.InactiveTimeout
+            App.Configuration.Location = My.Settings.WindowLocation
             App.Configuration.WindowState = My.Settings.WindowState
             App.Configuration.Save()
         End If
@@ -774,9 +784,9 @@ Public Class frmMain
     ''' </summary>
     Protected Sub SaveWindowState()
         If (Me.WindowState = FormWindowState.Normal) Then
-            App.Configuration.WindowLocation = Me.Location
+            App.Configuration.Location = Me.Location
         Else
-            App.Configuration.WindowLocation = Me.RestoreBounds.Location
+            App.Configuration.Location = Me.RestoreBounds.Location
         End If
         App.Configuration.WindowState = Me.WindowState
         Dim saved As Boolean = App.Configuration.Save()
@@ -785,8 +795,8 @@ Public Class frmMain
     Protected Sub RestoreWindowState()
         ' An empty point (0,0) is treated as "no saved location" and keeps the designer's
         ' CenterScreen placement. A window saved at exactly (0,0) is therefore also left centred.
-        If (Not App.Configuration.WindowLocation.IsEmpty) Then
-            Me.Location = App.Configuration.WindowLocation
+        If (Not App.Configuration.Location.IsEmpty) Then
+            Me.Location = App.Configuration.Location
         End If
         Me.WindowState = App.Configuration.WindowState
     End Sub
@@ -808,7 +818,7 @@ Public Class frmMain
         Using ep = New frmEnterPassword()
 
             ' Show the dialog.
-            If (ep.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+            If (ep.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
                 If (ep.txtPassword.Text = epw) Then
 
                     ' Set the flag to true.
