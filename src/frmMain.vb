@@ -796,6 +796,7 @@ Public Class frmMain
         ' An empty point (0,0) is treated as "no saved location" and keeps the designer's
         ' CenterScreen placement. A window saved at exactly (0,0) is therefore also left centred.
         If (Not App.Configuration.Location.IsEmpty) Then
+            Me.StartPosition = FormStartPosition.Manual
             Me.Location = App.Configuration.Location
         End If
         Me.WindowState = App.Configuration.WindowState
