@@ -19,13 +19,17 @@ Public Class OptionsTests
 
     <Fact>
     Sub RightPasswordAndNewPortReconnectTheReader()
+        Dim logFile = Path.Combine(GetCommonAppDataPath(), "DoorQualityAuditStation.log")
+        File.Delete(logFile)
         App.Configuration.RFID_OptionsPassword = "secret"
+        App.Configuration.VerboseLogging = False
         Dim newPort = NewField()
         Using form = OpenMainForm(newPort & ".missing")
             Using dialogs = AnswerDialogs(Sub(d) EnterPassword(d, "secret"),
                                           Sub(d)
                                               Dim options = CType(d, frmOptions)
                                               options.txtCOMPort.Text = newPort
+                                              options.chkLogToFile.Checked = True
                                               options.btnOK.PerformClick()
                                           End Sub)
                 form.mnuOptions.PerformClick()
@@ -38,6 +42,10 @@ Public Class OptionsTests
         Dim saved = AppConfig.GetInstance()
         saved.Initialize()
         Assert.Equal(newPort, saved.RFID_COMPort)
+        Assert.True(saved.VerboseLogging)
+        Assert.Contains("[Info]", File.ReadAllText(logFile))
+        App.Configuration.VerboseLogging = False
+        App.InitLogger()
     End Sub
 
 End Class
