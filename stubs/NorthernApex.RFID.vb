@@ -43,7 +43,6 @@ Namespace NorthernApex.RFID.ThingMagic
 
         Private _ReadThread As Thread
         Private ReadOnly _StopReading As New ManualResetEvent(False)
-        Private _ReadWriteMode As ReadWriteMode
 
         Public Property Antennas As Antennas
         Public ReadOnly Property PortName As String
@@ -73,8 +72,10 @@ Namespace NorthernApex.RFID.ThingMagic
             Return True
         End Function
 
+        ''' <summary>
+        ''' The stand-in writes no tags, so it reads the field the same way in either mode.
+        ''' </summary>
         Public Sub SetReadWriteMode(ByVal mode As ReadWriteMode)
-            _ReadWriteMode = mode
         End Sub
 
         ''' <summary>
