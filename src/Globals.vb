@@ -37,7 +37,7 @@ Public Module Globals
         lastInPut.cbSize = Marshal.SizeOf(lastInPut)
         lastInPut.dwTime = 0
         If GetLastInputInfo(lastInPut) Then
-            lastInputDateTime = TimeSpan.FromMilliseconds(Environment.TickCount - lastInPut.dwTime)
+            lastInputDateTime = TimeSpan.FromMilliseconds((Environment.TickCount - lastInPut.dwTime) And &HFFFFFFFFL)
         End If
         Return lastInputDateTime
     End Function
@@ -48,7 +48,7 @@ Public Module Globals
         Dim lastInPut As New LASTINPUTINFO()
         lastInPut.cbSize = Marshal.SizeOf(lastInPut)
         If GetLastInputInfo(lastInPut) Then
-            lastInputDateTime = DateTime.Now.Subtract(TimeSpan.FromMilliseconds(Environment.TickCount - lastInPut.dwTime))
+            lastInputDateTime = DateTime.Now.Subtract(TimeSpan.FromMilliseconds((Environment.TickCount - lastInPut.dwTime) And &HFFFFFFFFL))
         Else
             lastInputDateTime = Nothing
         End If
