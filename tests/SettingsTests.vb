@@ -47,6 +47,7 @@ Public Class SettingsTests
     <Fact>
     Sub UnreadableFileIsSetAsideAndDefaultsLoad()
         Dim folder = GetCommonAppDataPath()
+        Directory.CreateDirectory(folder)
         Dim badFilesBefore = Directory.GetFiles(folder, "DoorQualityAuditStation.config.*.bad").Length
         File.WriteAllText(ConfigFile, "not a settings file")
 
