@@ -319,7 +319,7 @@ Public Class frmMain
                 Dim previousLogToFile = App.Configuration.VerboseLogging
 
                 ' Launch options form.
-                Dim dr As DialogResult = optsForm.ShowDialog()
+                optsForm.ShowDialog()
 
                 ' Did the log to file setting change?
                 If (previousLogToFile <> App.Configuration.VerboseLogging) Then
@@ -350,7 +350,7 @@ Public Class frmMain
 
                         ' The module is closed here first, so that the Init and Connect below run
                         ' against the port now held in configuration.
-                        Dim ok As Boolean = _Module.Disconnect(1000)
+                        _Module.Disconnect(1000)
 
                     End If
 
@@ -505,8 +505,7 @@ Public Class frmMain
                 Dim invokeDelegate As New M5eControl.ConnectionStatusChangedDelegate(AddressOf _Module_Connected)
 
                 ' Invoke the delegate on the user thread.
-                Dim invokeResult As IAsyncResult =
-                    BeginInvoke(invokeDelegate, args)
+                BeginInvoke(invokeDelegate, args)
 
             Else
 
@@ -582,8 +581,7 @@ Public Class frmMain
                 Dim invokeDelegate As New M5eControl.StatusChangeDelegate(AddressOf _Module_StatusChanged)
 
                 ' Invoke the delegate on the user thread.
-                Dim invokeResult As IAsyncResult =
-                    BeginInvoke(invokeDelegate, args)
+                BeginInvoke(invokeDelegate, args)
 
                 ' Exit this method.
                 Exit Sub
@@ -654,8 +652,7 @@ Public Class frmMain
 
             Dim invokeDelegate As New M5eControl.RFIDTagReadDelegate(AddressOf _Module_TagRead)
 
-            Dim invokeResult As IAsyncResult =
-                BeginInvoke(invokeDelegate, args)
+            BeginInvoke(invokeDelegate, args)
 
         End If
 
@@ -789,7 +786,7 @@ Public Class frmMain
             App.Configuration.Location = Me.RestoreBounds.Location
         End If
         App.Configuration.WindowState = Me.WindowState
-        Dim saved As Boolean = App.Configuration.Save()
+        App.Configuration.Save()
     End Sub
 
     Protected Sub RestoreWindowState()
@@ -827,7 +824,7 @@ Public Class frmMain
 
                 Else
 
-                    Dim msg = MessageBox.Show("The password you entered is incorrect.", "Login Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("The password you entered is incorrect.", "Login Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
                 End If
 
