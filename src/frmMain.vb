@@ -300,9 +300,8 @@ Public Class frmMain
     End Sub
 
     Private Sub btnMenu_Click(sender As System.Object, e As System.EventArgs) Handles btnMenu.Click
-        ' The designer sizes btnMenu at 47 x 48, so this point is the button's bottom-right
-        ' corner. The menu drops down and to the left from there.
-        cmsMenu.Show(btnMenu.PointToScreen(New Point(47, 48)), ToolStripDropDownDirection.BelowLeft)
+        ' The menu drops down and to the left from the button's bottom-right corner.
+        cmsMenu.Show(btnMenu.PointToScreen(New Point(btnMenu.Size)), ToolStripDropDownDirection.BelowLeft)
     End Sub
 
     Private Sub mnuOptions_Click(sender As System.Object, e As System.EventArgs) Handles mnuOptions.Click
@@ -484,7 +483,7 @@ Public Class frmMain
             lbl.Text = String.Format("Read {0} of {1} tags", _ScanLastInventoryCount, _InventoryCount)
             Exit Sub
         End If
-        lbl.Text = String.Format("No Tags Read", _ScanLastInventoryCount)
+        lbl.Text = "No Tags Read"
     End Sub
 
     ''' <summary>
@@ -674,7 +673,7 @@ Public Class frmMain
             ' With several tags in range no tag data is shown, only the count; for example, three
             ' tags show "3 tags detected".
             If (tags.Count > 1) Then
-                lblTagData.Text = String.Format("{0} tags detected", tags.Count.ToString())
+                lblTagData.Text = String.Format("{0} tags detected", tags.Count)
                 Exit Sub
             End If
 
