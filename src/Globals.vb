@@ -32,23 +32,23 @@ Public Module Globals
 
     'This function obtains the time elapsed since the last input
     Public Function GetIdleTimeSpan() As TimeSpan
-        Dim lastInputDateTime As TimeSpan
-        Dim lastInPut As New LASTINPUTINFO()
-        lastInPut.cbSize = Marshal.SizeOf(lastInPut)
-        lastInPut.dwTime = 0
-        If GetLastInputInfo(lastInPut) Then
-            lastInputDateTime = TimeSpan.FromMilliseconds((Environment.TickCount - lastInPut.dwTime) And &HFFFFFFFFL)
+        Dim idleTime As TimeSpan
+        Dim lastInput As New LASTINPUTINFO()
+        lastInput.cbSize = Marshal.SizeOf(lastInput)
+        lastInput.dwTime = 0
+        If GetLastInputInfo(lastInput) Then
+            idleTime = TimeSpan.FromMilliseconds((Environment.TickCount - lastInput.dwTime) And &HFFFFFFFFL)
         End If
-        Return lastInputDateTime
+        Return idleTime
     End Function
 
     Public Function GetLastUserInputTime() As DateTime
 
         Dim lastInputDateTime As DateTime
-        Dim lastInPut As New LASTINPUTINFO()
-        lastInPut.cbSize = Marshal.SizeOf(lastInPut)
-        If GetLastInputInfo(lastInPut) Then
-            lastInputDateTime = DateTime.Now.Subtract(TimeSpan.FromMilliseconds((Environment.TickCount - lastInPut.dwTime) And &HFFFFFFFFL))
+        Dim lastInput As New LASTINPUTINFO()
+        lastInput.cbSize = Marshal.SizeOf(lastInput)
+        If GetLastInputInfo(lastInput) Then
+            lastInputDateTime = DateTime.Now.Subtract(TimeSpan.FromMilliseconds((Environment.TickCount - lastInput.dwTime) And &HFFFFFFFFL))
         Else
             lastInputDateTime = Nothing
         End If

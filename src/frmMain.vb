@@ -715,8 +715,8 @@ Public Class frmMain
     ''' <summary>
     ''' False tints the form MistyRose, and True restores the Control colour.
     ''' </summary>
-    Private Sub DoSetInkToActiveState(mode As Boolean)
-        _DatabaseConnected = mode
+    Private Sub DoSetInkToActiveState(connected As Boolean)
+        _DatabaseConnected = connected
         Me.BackColor = If(_DatabaseConnected, SystemColors.Control, Color.MistyRose)
         DoInitControls()
     End Sub
@@ -801,22 +801,22 @@ Public Class frmMain
 #End Region
 
     ''' <summary>
-    ''' Returns True only when the dialog closes with OK and the entered text equals epw. Cancel
-    ''' returns False silently. A wrong entry shows one error message and returns False with no
-    ''' retry.
+    ''' Returns True only when the dialog closes with OK and the entered text equals
+    ''' expectedPassword. Cancel returns False silently. A wrong entry shows one error message and
+    ''' returns False with no retry.
     ''' </summary>
-    Private Function CheckPassword(epw As String) As Boolean
+    Private Function CheckPassword(expectedPassword As String) As Boolean
 
 
         ' Set the result.
         Dim success As Boolean = False
 
         ' Create the dialog.
-        Using ep = New frmEnterPassword()
+        Using passwordForm = New frmEnterPassword()
 
             ' Show the dialog.
-            If (ep.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
-                If (ep.txtPassword.Text = epw) Then
+            If (passwordForm.ShowDialog() = System.Windows.Forms.DialogResult.OK) Then
+                If (passwordForm.txtPassword.Text = expectedPassword) Then
 
                     ' Set the flag to true.
                     success = True
