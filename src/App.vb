@@ -186,7 +186,7 @@ Public Class AppConfig
     End Sub
 
     ''' <summary>
-    ''' CALLED AUTOMATICALLY by Westwind.Auto.Configuration on App.Start
+    ''' CALLED AUTOMATICALLY by Westwind.Utilities.Configuration's AppConfiguration.Initialize
     '''   Specializes the provider for this application
     ''' </summary>
     Protected Overrides Function OnCreateDefaultProvider(ByVal sectionName As String,
